@@ -49,7 +49,7 @@ Public Class Form1Tests
 
     <Fact>
     Sub AddNodeInstallsItsEmcyAndEightPdosAndListsWhatTheBusGives()
-        IO.File.WriteAllLines(Bus, {"85 10 20", "205 01 02 03 04 05 06 07 08", "485 AA"})
+        IO.File.WriteAllLines(Bus, {"85 10 20", "205 01 02 03 04 05 06 07 08", "185 AA"})
         AddNode(5)
 
         Assert.False(Form.Btn_AddNode.Visible Or Form.Btn_LoadEDS.Visible)
@@ -58,8 +58,8 @@ Public Class Form1Tests
         Assert.Equal({"EMCY 85 : 10 20 00 00 00 00 00 00 ",
                       "RxPDO 205 : 01 02 03 04 05 06 07 08 ", "RxPDO 305 : 00 00 00 00 00 00 00 00 ",
                       "RxPDO 405 : 00 00 00 00 00 00 00 00 ", "RxPDO 505 : 00 00 00 00 00 00 00 00 ",
-                      "TxPDO 185 : 00 00 00 00 00 00 00 00 ", "TxPDO 285 : 00 00 00 00 00 00 00 00 ",
-                      "TxPDO 385 : 00 00 00 00 00 00 00 00 ", "TxPDO 485 : AA 00 00 00 00 00 00 00 "}, Listed())
+                      "TxPDO 185 : AA 00 00 00 00 00 00 00 ", "TxPDO 285 : 00 00 00 00 00 00 00 00 ",
+                      "TxPDO 385 : 00 00 00 00 00 00 00 00 ", "TxPDO 485 : 00 00 00 00 00 00 00 00 "}, Listed())
     End Sub
 
     Private Function WriteEds(ByVal ParamArray Lines As String()) As String
@@ -78,8 +78,9 @@ Public Class Form1Tests
 
         Assert.Null(Answer(AddressOf Form.Btn_LoadEDS.PerformClick, eds))
         Assert.False(Form.Btn_AddNode.Visible Or Form.Btn_LoadEDS.Visible)
+        Form.Combo_Node.SelectedIndex = 0
+        Form.Combo_Node.SelectedIndex = 6
         Assert.True(Form.Btn_Remove.Enabled)
-        NextRefresh()
         Assert.Equal({"RxPDO 207 : 00 00 00 00 00 00 00 00 ", "TxPDO 187 : 0F 00 00 00 00 00 00 00 "}, Listed())
     End Sub
 
@@ -98,7 +99,7 @@ Public Class Form1Tests
         IO.File.WriteAllLines(Bus, {"705 05"})
         AddNode(5)
         NextRefresh()
-        Assert.Equal("NMT State: Operation mode", Listed()(0))
+        Assert.Equal({"NMT State: Operation mode", "EMCY 85 : 00 00 00 00 00 00 00 00 "}, Listed().Take(2))
 
         IO.File.AppendAllLines(Bus, {"705 7F", "85 01"})
         NextRefresh()
@@ -120,6 +121,9 @@ Public Class Form1Tests
         Assert.True(Form.Btn_AddNode.Visible And Form.Btn_AddNode.Enabled And Form.Btn_LoadEDS.Visible And Form.Btn_LoadEDS.Enabled)
         Assert.False(Form.Btn_Remove.Enabled)
         Assert.Empty(Listed())
+        Form.Combo_Node.SelectedIndex = 0
+        Form.Combo_Node.SelectedIndex = 4
+        Assert.True(Form.Btn_AddNode.Visible)
         Assert.Null(Answer(AddressOf Form.Btn_AddNode.PerformClick))
     End Sub
 
@@ -135,6 +139,7 @@ Public Class Form1Tests
         Assert.Empty(Listed())
 
         Form.Btn_Initial.PerformClick()
+        Form.Combo_Node.SelectedIndex = 0
         Form.Combo_Node.SelectedIndex = 4
         Assert.True(Form.Btn_AddNode.Visible)
         Assert.Null(Answer(AddressOf Form.Btn_AddNode.PerformClick))

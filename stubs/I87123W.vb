@@ -216,8 +216,8 @@ Namespace I87123W_Net
         ' The last frame on the COB-ID in the bus file, read anew at each call; Nothing when there is none.
         Private Shared Function Heard(ByVal CobId As UShort) As Byte()
             Dim bus = Environment.GetEnvironmentVariable("I87123W_BUS")
-            Dim frame As Byte() = Nothing
             If String.IsNullOrEmpty(bus) OrElse Not IO.File.Exists(bus) Then Return Nothing
+            Dim frame As Byte() = Nothing
             For Each line In IO.File.ReadAllLines(bus)
                 Dim fields = line.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
                 If fields.Length > 0 AndAlso Convert.ToUInt16(fields(0), 16) = CobId Then

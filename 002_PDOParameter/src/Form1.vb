@@ -325,7 +325,7 @@ Public Class Form1
         If Text_EntryData.Text = "" Then
             Text_EntryData.Text = "0"
         End If
-        PDOMapData = Val("&H" + Text_EntryData.Text)
+        PDOMapData = Val("&H" + Text_EntryData.Text) And &HFFFFFFFFL
         ' PDOTYPE sends the mapping to the kind of PDO currently listed.
         ret = I87123_DynamicPDO(SLOT, NODE, PDOCOBID, PDOTYPE, PDOMapEntry, PDOMapData, BlockMode)
         If ret Then

@@ -104,10 +104,10 @@ Public Class Form1Tests
         Form.Text_Entry.Text = "1"
         Click(Form.Text_EntryData, "62000108", Form.Btn_DynamicPDO)
         Form.Text_Entry.Text = "2"
-        Click(Form.Text_EntryData, "62000208", Form.Btn_DynamicPDO)
+        Click(Form.Text_EntryData, "A0000208", Form.Btn_DynamicPDO)
         Form.Text_Entry.Text = "1"
         Assert.Null(Click(Form.Text_EntryData, "6200010a", Form.Btn_DynamicPDO))
-        Assert.Equal({"Entry 1: 6200010A", "Entry 2: 62000208"}, Shown(Form.List_MapData.Items).Skip(3))
+        Assert.Equal({"Entry 1: 6200010A", "Entry 2: A0000208"}, Shown(Form.List_MapData.Items).Skip(3))
     End Sub
 
     <Fact>

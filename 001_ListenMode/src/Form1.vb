@@ -34,6 +34,7 @@ Public Class Form1
     Private Sub Form1_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         ' This runs on close whether or not the master was started, and its return is not checked.
         I87123_ShutdownMaster(SLOT)
+        uart_Close(PORT)
     End Sub
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim i As Int16
@@ -82,13 +83,13 @@ Public Class Form1
             Case 2
                 DelayTime = 3
             Case 3
-
+                DelayTime = 1
             Case 4
                 DelayTime = 1
             Case 5
-
+                DelayTime = 0
             Case 6
-
+                DelayTime = 0
             Case 7
                 DelayTime = 0
         End Select

@@ -90,6 +90,7 @@ Public Class Form1
     Private Sub Form1_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         ' This runs on every close, whether or not the master was started.
         I87123_ShutdownMaster(SLOT)
+        PACNET.UART.Close(PORT)
     End Sub
 
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

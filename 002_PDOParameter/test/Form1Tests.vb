@@ -52,6 +52,13 @@ Public Class Form1Tests
         Assert.True(Form.Combo_Slot.Enabled And Form.Combo_Baud.Enabled And Form.Btn_Initial.Visible And Form.Btn_AddNode.Visible)
         Assert.False(Form.Pal_PDOInstall.Enabled Or Form.Pal_PDOParameter.Enabled Or Form.Combo_Node.Enabled Or Form.Btn_Shutdown.Enabled Or Form.Btn_Remove.Enabled)
         AddNode()
+
+        Form.Close()
+        Using other As New PDO_Parameter.Form1
+            other.Show()
+            Assert.Null(Answer(AddressOf other.Btn_Initial.PerformClick))
+            other.Close()
+        End Using
     End Sub
 
     <Fact>

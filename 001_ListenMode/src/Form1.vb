@@ -303,10 +303,10 @@ Public Class Form1
         'Variable Definition
         Dim ListString As String
         Dim i, cnt As UInt16
-        ' This holds up to 11 PDO positions for the RxPDO and TxPDO lists.
-        Dim pos(10) As UInt16
+        ' This holds up to 11 PDO COB-IDs for the RxPDO and TxPDO lists.
+        Dim cobID(10) As UInt16
         Dim emcyID As UInt16
-        Dim nmtState, rpdoID, tpdoID As Byte
+        Dim nmtState, rpdoCount, tpdoCount As Byte
         Dim ValidNo, State As Byte
 
         List_EntryData.Items.Clear()
@@ -352,12 +352,12 @@ Public Class Form1
 
         End If
 
-        ret = I87123_GetRxPDOID(SLOT, NODE, rpdoID, pos, BlockMode)
+        ret = I87123_GetRxPDOID(SLOT, NODE, rpdoCount, cobID, BlockMode)
 
         If ret = 0 Then
             Dim Data(8) As Byte
             'Show the last data of each RxPDO -------------------
-            For i = 0 To rpdoID - 1
+            For i = 0 To rpdoCount - 1
                 'Init Data
                 For cnt = 0 To 7
                     ' Data is cleared so that bytes the read leaves unwritten show as 00, not as
@@ -366,10 +366,10 @@ Public Class Form1
                 Next
 
                 'Read the last data of each RxPDO
-                ret = I87123_GetPDOLastData(SLOT, pos(i), State, ValidNo, Data, BlockMode)
+                ret = I87123_GetPDOLastData(SLOT, cobID(i), State, ValidNo, Data, BlockMode)
 
                 If ret = 0 Or ret = 15 Then
-                    ListString = "RxPDO " + pos(i).ToString("X") + " : "
+                    ListString = "RxPDO " + cobID(i).ToString("X") + " : "
 
                     For cnt = 0 To 7
                         ListString = ListString + Data(cnt).ToString("X2") + " "
@@ -381,21 +381,21 @@ Public Class Form1
             '----------------------------------------------------
         End If
 
-        ret = I87123_GetTxPDOID(SLOT, NODE, tpdoID, pos, BlockMode)
+        ret = I87123_GetTxPDOID(SLOT, NODE, tpdoCount, cobID, BlockMode)
 
         If ret = 0 Then
             Dim Data(8) As Byte
             'Show the last data of each TxPDO -------------------
-            For i = 0 To tpdoID - 1
+            For i = 0 To tpdoCount - 1
                 'Init Data
                 For cnt = 0 To 7
                     Data(cnt) = 0
                 Next
 
                 'Read the last data of each TxPDO
-                ret = I87123_GetPDOLastData(SLOT, pos(i), State, ValidNo, Data, BlockMode)
+                ret = I87123_GetPDOLastData(SLOT, cobID(i), State, ValidNo, Data, BlockMode)
                 If ret = 0 Or ret = 15 Then
-                    ListString = "TxPDO " + pos(i).ToString("X") + " : "
+                    ListString = "TxPDO " + cobID(i).ToString("X") + " : "
 
                     For cnt = 0 To 7
                         ListString = ListString + Data(cnt).ToString("X2") + " "

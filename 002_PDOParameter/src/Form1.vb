@@ -9,21 +9,21 @@ Public Class Form1
     Private Sub GetPDOID()
 
         Dim i As UShort
-        Dim RPDOID(10) As UShort
+        Dim PDOIDs(10) As UShort
         Dim NoOfPDO As Byte
 
         Combo_PDOID.Items.Clear()
         ' Combo_PDOType index 1 is "TxPDO", so any nonzero PDOTYPE reads the Tx list.
         If PDOTYPE Then 'True = Tx
-            ret = I87123_GetTxPDOID(SLOT, NODE, NoOfPDO, RPDOID, BlockMode)
+            ret = I87123_GetTxPDOID(SLOT, NODE, NoOfPDO, PDOIDs, BlockMode)
         Else
-            ret = I87123_GetRxPDOID(SLOT, NODE, NoOfPDO, RPDOID, BlockMode)
+            ret = I87123_GetRxPDOID(SLOT, NODE, NoOfPDO, PDOIDs, BlockMode)
         End If
         If ret = 0 AndAlso NoOfPDO > 0 Then
             For i = 0 To NoOfPDO - 1
                 ' "X3" writes the ID as hex without a prefix (385 shows as "181"), and
                 ' GetPDOMapData reads it back with Val("&H" + text).
-                Combo_PDOID.Items.Add(RPDOID(i).ToString("X3"))
+                Combo_PDOID.Items.Add(PDOIDs(i).ToString("X3"))
             Next
         End If
 
@@ -261,7 +261,7 @@ Public Class Form1
     Private Sub Btn_InstallPDO_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_InstallPDO.Click
         Dim PDOID As UShort
         Dim PDONo As UShort
-        Dim i As Byte
+        Dim InstallType As Byte
 
         ' An empty box is written back as "0", so the value sent is visible to the user.
         If Text_Install_ID.Text = "" Then
@@ -274,8 +274,8 @@ Public Class Form1
         End If
         PDONo = Val(Text_Install_No.Text)
 
-        i = Combo_Install_Type.SelectedIndex
-        ret = I87123_InstallPDO(SLOT, NODE, PDOID, i, PDONo, BlockMode)
+        InstallType = Combo_Install_Type.SelectedIndex
+        ret = I87123_InstallPDO(SLOT, NODE, PDOID, InstallType, PDONo, BlockMode)
 
         If ret Then
             errstr = "InstallPDO Error, = " + Str(ret)
@@ -285,7 +285,7 @@ Public Class Form1
 
         ' Combo_Install_Type and Combo_PDOType both list RxPDO then TxPDO, so equal indexes mean
         ' the new PDO belongs to the list on screen.
-        If PDOTYPE = i Then
+        If PDOTYPE = InstallType Then
             GetPDOID()
         End If
 

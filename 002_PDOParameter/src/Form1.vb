@@ -40,7 +40,6 @@ Public Class Form1
     Private Sub GetPDOMapData()
         Dim NoOfEntry As Byte
         Dim i As UShort
-        Dim PDOSID As UShort
         Dim EvTimer As UShort
         Dim MapData(10) As UInteger
         Dim TxType As Byte
@@ -52,7 +51,6 @@ Public Class Form1
         ' send 0 as the COB-ID.
         PDOCOBID = 0
         If Combo_PDOID.Items.Count = 0 Then Exit Sub 'No PDO ID is available
-        PDOSID = Combo_PDOID.SelectedIndex
         ' Every parameter button uses PDOCOBID, so it must follow the ID currently shown in the
         ' combo.
         PDOCOBID = Val("&H" + Combo_PDOID.Text)

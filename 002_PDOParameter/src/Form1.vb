@@ -4,8 +4,6 @@ Imports I87123W_Net.I87123W
 
 Public Class Form1
 
-#Region " Windows Form Designer generated code "
-
     Private Sub GetPDOID()
 
         Dim i As UShort
@@ -70,9 +68,6 @@ Public Class Form1
             End If
         End If
     End Sub
-
-
-#End Region
 
     ''' <summary>
     ''' BlockMode is passed unchanged to every I87123 call.

@@ -82,15 +82,9 @@ Public Class Form1
                 DelayTime = 7
             Case 2
                 DelayTime = 3
-            Case 3
+            Case 3, 4
                 DelayTime = 1
-            Case 4
-                DelayTime = 1
-            Case 5
-                DelayTime = 0
-            Case 6
-                DelayTime = 0
-            Case 7
+            Case 5, 6, 7
                 DelayTime = 0
         End Select
     End Sub
